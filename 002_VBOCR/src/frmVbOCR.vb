@@ -285,12 +285,12 @@ L0:
 				OCRCtl1.ReadTopWindow(Text_Class.Text, Text_Caption.Text)
 			Case 4
 				If GetInt(Text_Handle.Text, Wnd) Then
-					Exit Sub
+					GoTo L1
 				End If
 				OCRCtl1.ReadWindow(Wnd)
 			Case 3
 				If GetInt(Text_Handle.Text, Wnd) Then
-					Exit Sub
+					GoTo L1
 				End If
 				Dim PrevWnd As Integer
 				' The window with the given handle is brought to the foreground for the read, and
@@ -307,16 +307,16 @@ L0:
 				OCRCtl1.ReadFile(BitmapFileName)
 			Case 0
 				If GetInt(Text_AX.Text, X) Then
-					Exit Sub
+					GoTo L1
 				End If
 				If GetInt(Text_AY.Text, Y) Then
-					Exit Sub
+					GoTo L1
 				End If
 				If GetInt(Text_BX.Text, W) Then
-					Exit Sub
+					GoTo L1
 				End If
 				If GetInt(Text_BY.Text, H) Then
-					Exit Sub
+					GoTo L1
 				End If
 				OCRCtl1.ReadScreen(X, Y, W, H)
 		End Select
@@ -330,7 +330,7 @@ L0:
 				FileClose(1)
 				CmdLine = "write.exe " & Chr(34) & TmpFileName & Chr(34)
 			Else
-				CmdLine = "write.exe " & Chr(34) & OCRCtl1.Dest & Chr(34) & Chr(34)
+				CmdLine = "write.exe " & Chr(34) & OCRCtl1.Dest & Chr(34)
 			End If
 			R = Shell(CmdLine, AppWinStyle.NormalFocus)
 			If R = 0 Then
@@ -344,7 +344,7 @@ L0:
 			End If
 		End If
 
-
+L1: 
 		OCRCtl1.Term()
 		EndWait()
 		Exit Sub
@@ -360,27 +360,42 @@ L0:
 		End If
 	End Sub
 	
+	''' <summary>
+	''' Mono's ColorTranslator.FromOle reads the OLE system colours Window and InactiveBorder as
+	''' plain RGB, which gives near-black.
+	''' </summary>
+	Private Function FromOle(ByVal OleColor As Integer) As System.Drawing.Color
+		Select Case OleColor
+			Case &H80000005
+				FromOle = System.Drawing.SystemColors.Window
+			Case &H8000000B
+				FromOle = System.Drawing.SystemColors.InactiveBorder
+			Case Else
+				FromOle = System.Drawing.ColorTranslator.FromOle(OleColor)
+		End Select
+	End Function
+	
 	Private Sub Text_Rect_Set(ByRef IsEnabled As Boolean, ByRef Color As Integer)
 
 		Text_AX.Enabled = IsEnabled
-		Text_AX.BackColor = System.Drawing.ColorTranslator.FromOle(Color)
+		Text_AX.BackColor = FromOle(Color)
 		Text_AY.Enabled = IsEnabled
-		Text_AY.BackColor = System.Drawing.ColorTranslator.FromOle(Color)
+		Text_AY.BackColor = FromOle(Color)
 		Text_BX.Enabled = IsEnabled
-		Text_BX.BackColor = System.Drawing.ColorTranslator.FromOle(Color)
+		Text_BX.BackColor = FromOle(Color)
 		Text_BY.Enabled = IsEnabled
-		Text_BY.BackColor = System.Drawing.ColorTranslator.FromOle(Color)
+		Text_BY.BackColor = FromOle(Color)
 
 	End Sub
 	
 	Private Sub Text_Wnd_Set(ByRef IsEnabled As Boolean, ByRef Color As Integer)
 
 		Text_Handle.Enabled = IsEnabled
-		Text_Handle.BackColor = System.Drawing.ColorTranslator.FromOle(Color)
+		Text_Handle.BackColor = FromOle(Color)
 		Text_Caption.Enabled = IsEnabled
-		Text_Caption.BackColor = System.Drawing.ColorTranslator.FromOle(Color)
+		Text_Caption.BackColor = FromOle(Color)
 		Text_Class.Enabled = IsEnabled
-		Text_Class.BackColor = System.Drawing.ColorTranslator.FromOle(Color)
+		Text_Class.BackColor = FromOle(Color)
 
 	End Sub
 	
@@ -390,10 +405,10 @@ L0:
 			' Disabled fields use InactiveBorder, as in the designer.
 			Text_Rect_Set(True, &H80000005)
 			Text_FileIn.Enabled = False
-			Text_FileIn.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000B)
+			Text_FileIn.BackColor = FromOle(&H8000000B)
 			But_Browse.Enabled = False
 			Combo1.Enabled = False
-			Combo1.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000B)
+			Combo1.BackColor = FromOle(&H8000000B)
 			Text_Wnd_Set(False, &H8000000B)
 		End If
 	End Sub
@@ -401,11 +416,11 @@ L0:
 	Private Sub Option2_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option2.CheckedChanged
 		If eventSender.Checked Then
 			Text_FileIn.Enabled = True
-			Text_FileIn.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+			Text_FileIn.BackColor = FromOle(&H80000005)
 			Text_Rect_Set(False, &H8000000B)
 			But_Browse.Enabled = True
 			Combo1.Enabled = False
-			Combo1.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000B)
+			Combo1.BackColor = FromOle(&H8000000B)
 			Text_Wnd_Set(False, &H8000000B)
 		End If
 	End Sub
@@ -413,10 +428,10 @@ L0:
 	Private Sub Option3_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option3.CheckedChanged
 		If eventSender.Checked Then
 			Combo1.Enabled = True
-			Combo1.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+			Combo1.BackColor = FromOle(&H80000005)
 			Text_Wnd_Set(True, &H80000005)
 			Text_FileIn.Enabled = False
-			Text_FileIn.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000B)
+			Text_FileIn.BackColor = FromOle(&H8000000B)
 			Text_Rect_Set(False, &H8000000B)
 			But_Browse.Enabled = False
 		End If
@@ -425,14 +440,14 @@ L0:
 	Private Sub Option4_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option4.CheckedChanged
 		If eventSender.Checked Then
 			Text_FileOut.Enabled = False
-			Text_FileOut.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000B)
+			Text_FileOut.BackColor = FromOle(&H8000000B)
 		End If
 	End Sub
 	
 	Private Sub Option5_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Option5.CheckedChanged
 		If eventSender.Checked Then
 			Text_FileOut.Enabled = True
-			Text_FileOut.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+			Text_FileOut.BackColor = FromOle(&H80000005)
 		End If
 	End Sub
 
