@@ -7,7 +7,7 @@ Partial Class frmSrcBmp
 	'It can be modified using the Windows Form Designer.
 	'Do not modify it using the code editor.
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Me.Picture1 = New System.Windows.Forms.PictureBox()
+        Me.Picture1 = New PictureBox()
         CType(Me.Picture1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '

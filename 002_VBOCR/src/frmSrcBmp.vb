@@ -9,6 +9,19 @@ Partial Friend Class frmSrcBmp
 		InitializeComponent()
 	End Sub
 
+	''' <summary>
+	''' Mono's double-buffered PictureBox paints no 24-bit bitmap, so this one paints straight to
+	''' the window.
+	''' </summary>
+	Friend Class PictureBox
+		Inherits System.Windows.Forms.PictureBox
+
+		Public Sub New()
+			MyBase.New()
+			DoubleBuffered = False
+		End Sub
+	End Class
+
 #Region "Upgrade Support "
     Private Shared m_vb6FormDefInstance As frmSrcBmp
 

@@ -132,6 +132,13 @@ Public Class FrmVbOCRTests
 		Assert.True(frmSrcBmp.DefInstance.Visible)
 		Assert.Equal("Source Bitmap file " & Name, frmSrcBmp.DefInstance.Text)
 		Assert.Equal(New Size(500, 100), frmSrcBmp.DefInstance.Picture1.Image.Size)
+		' The words are painted on the screen, black on white.
+		Dim Area As Rectangle = frmSrcBmp.DefInstance.Picture1.RectangleToScreen(frmSrcBmp.DefInstance.Picture1.ClientRectangle)
+		Using Shown As New Bitmap(Area.Width, Area.Height)
+			Graphics.FromImage(Shown).CopyFromScreen(Area.Location, Point.Empty, Area.Size)
+			Assert.Equal(Color.White.ToArgb(), Shown.GetPixel(2, 2).ToArgb())
+			Assert.Contains(Enumerable.Range(0, 500).Select(Function(x) Shown.GetPixel(x, 50).R), Function(r) r < 64)
+		End Using
 	End Sub
 
 	<Fact>
@@ -308,11 +315,11 @@ Module Ui
 	End Function
 
 	''' <summary>
-	''' Writes a 500 x 100 bitmap that shows the words, and gives back its path.
+	''' Writes a 500 x 100 bitmap of 24 bits a pixel that shows the words, and gives back its path.
 	''' </summary>
 	Public Function MakeBitmap(ByVal Words As String) As String
 		MakeBitmap = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "words.bmp")
-		Using Picture As New Bitmap(500, 100)
+		Using Picture As New Bitmap(500, 100, Imaging.PixelFormat.Format24bppRgb)
 			Using Graphics As Graphics = Graphics.FromImage(Picture)
 				Graphics.Clear(Color.White)
 				Graphics.DrawString(Words, New Font("DejaVu Sans", 24), Brushes.Black, 10, 30)
