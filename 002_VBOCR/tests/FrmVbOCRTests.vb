@@ -55,6 +55,14 @@ Public Class FrmVbOCRTests
 		RecognizeWindow = File.ReadAllText(TmpFile)
 	End Function
 
+	''' <summary>
+	''' The eight flag boxes, in the order of their bits, Bol (&amp;H100) to CharColor (&amp;H8000).
+	''' </summary>
+	Private Function FlagBoxes() As CheckBox()
+		FlagBoxes = New CheckBox() {Main.Check_Bol, Main.Check_Eol, Main.Check_Space, Main.Check_Char,
+			Main.Check_Font, Main.Check_CharHex, Main.Check_CharFont, Main.Check_CharColor}
+	End Function
+
 	<Fact>
 	Public Sub OptionButtonsEnableAndColourTheirFields()
 		Dim Groups()() As Control = {
@@ -83,8 +91,7 @@ Public Class FrmVbOCRTests
 
 	<Fact>
 	Public Sub FormatListEnablesTheFlagsForVerboseAndBinaryOnly()
-		Dim Flags() As CheckBox = {Main.Check_Bol, Main.Check_Eol, Main.Check_Space, Main.Check_Char,
-			Main.Check_Font, Main.Check_CharHex, Main.Check_CharFont, Main.Check_CharColor}
+		Dim Flags() As CheckBox = FlagBoxes()
 		For i As Integer = 0 To 4
 			Main.Combo2.SelectedIndex = i
 			For Each Flag As CheckBox In Flags
@@ -193,8 +200,7 @@ Public Class FrmVbOCRTests
 
 	<Fact>
 	Public Sub VerboseAndBinaryHoldTheItemsOfTheFlagsSet()
-		Dim Flags() As CheckBox = {Main.Check_Bol, Main.Check_Eol, Main.Check_Space, Main.Check_Char,
-			Main.Check_Font, Main.Check_CharHex, Main.Check_CharFont, Main.Check_CharColor}
+		Dim Flags() As CheckBox = FlagBoxes()
 		Dim Keys() As String = {"Bol", "Eol", "Space", "Char", "Font", "CharHex", "CharFont", "CharColor"}
 		For Format As Integer = 2 To 3
 			Main.Combo2.SelectedIndex = Format
