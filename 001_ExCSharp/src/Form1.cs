@@ -30,8 +30,17 @@ namespace ExCSharp
         [DllImport("user32.dll")]
         static extern IntPtr GetDC(IntPtr hwnd);
 
+        [DllImport("user32.dll")]
+        static extern int ReleaseDC(IntPtr hwnd, IntPtr hDC);
+
         [DllImport("gdi32.dll")]
         static extern IntPtr CreateCompatibleDC(IntPtr hDC);
+
+        [DllImport("gdi32.dll")]
+        static extern bool DeleteDC(IntPtr hDC);
+
+        [DllImport("gdi32.dll")]
+        static extern bool DeleteObject(IntPtr obj);
 
         [DllImport("gdi32.dll")]
         static extern IntPtr CreateCompatibleBitmap(IntPtr hDC, int nWidth, int nHeight);
@@ -154,13 +163,17 @@ namespace ExCSharp
             // Image.FromHbitmap can read it; GDI bitmaps should not be read while still selected
             // into a DC.
             bmp = SelectObject(hdcDest, oldBmp);
+            DeleteDC(hdcDest);
+            ReleaseDC(hdcSrc, hdc);
 
             // save screen data
             Bitmap image = Image.FromHbitmap(bmp);
+            DeleteObject(bmp);
             // A relative path, so the file lands in the current working directory; ReadFile below
             // opens the same name.
             String FileName = "image.bmp";
             image.Save(FileName, ImageFormat.Bmp);
+            image.Dispose();
 
             // ocr screen data
             OCR.SDK m_SDK = new SDKClass();

@@ -1,6 +1,7 @@
 // The jobs of 001_ExCSharp, run through Form1 as the program shows it.
 using System;
 using System.Collections.Generic;
+using System.Diagnostics;
 using System.Drawing;
 using System.IO;
 using System.Linq;
@@ -58,6 +59,15 @@ namespace ExCSharp.Tests
             using (var image = Image.FromFile("image.bmp"))
                 Assert.Equal(new Size(640, 480), image.Size);
             Assert.Equal(Label, File.ReadAllText("text.txt"));
+
+            // Each read frees its copy of the screen (640 x 480 x 4 bytes) before the next.
+            long before = Process.GetCurrentProcess().WorkingSet64;
+            for (int i = 0; i < 10; i++)
+                Click("Recognize");
+            GC.Collect();
+            GC.WaitForPendingFinalizers();
+            long after = Process.GetCurrentProcess().WorkingSet64;
+            Assert.True(after - before < 5 * 640 * 480 * 4, "grew by " + (after - before));
         }
     }
 

@@ -302,9 +302,7 @@ L0:
 			Case 2
 				OCRCtl1.ReadDesktopWindow()
 			Case 1
-				' This reads BitmapFileName, which only Browse sets. Text_FileIn is checked only
-				' for being empty.
-				OCRCtl1.ReadFile(BitmapFileName)
+				OCRCtl1.ReadFile(Text_FileIn.Text)
 			Case 0
 				If GetInt(Text_AX.Text, X) Then
 					GoTo L1
@@ -326,7 +324,7 @@ L0:
 			' is chosen.
 			If Option4.Checked Or (Combo2.SelectedIndex = 3) Then
 				FileOpen(1, TmpFileName, OpenMode.Output, OpenAccess.Write)
-				PrintLine(1, OCRCtl1.Text, Len(OCRCtl1.Text))
+				PrintLine(1, OCRCtl1.Text)
 				FileClose(1)
 				CmdLine = "write.exe " & Chr(34) & TmpFileName & Chr(34)
 			Else

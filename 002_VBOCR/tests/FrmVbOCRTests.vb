@@ -158,6 +158,15 @@ Public Class FrmVbOCRTests
 		File.Delete(TmpFile)
 		Assert.Empty(Ui.Click(Main.But_Recognize))
 		Assert.Contains("LAZY DOG JUMPS", File.ReadAllText(TmpFile))
+
+		' A path typed into the box is read, not the one Browse gave before.
+		Dim Typed As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "typed.bmp")
+		File.Delete(Typed)
+		File.Move(Ui.MakeBitmap("BIG RED HEN"), Typed)
+		Main.Text_FileIn.Text = Typed
+		File.Delete(TmpFile)
+		Assert.Empty(Ui.Click(Main.But_Recognize))
+		Assert.Contains("BIG RED HEN", File.ReadAllText(TmpFile))
 	End Sub
 
 	<Fact>

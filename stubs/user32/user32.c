@@ -1,7 +1,8 @@
 /* Stand-in for the Windows user32 and gdi32 functions that the two programs import, which are not
- * to be had here: GetDesktopWindow, GetDC, GetForegroundWindow and SetForegroundWindow (user32),
- * CreateCompatibleDC, CreateCompatibleBitmap, SelectObject and BitBlt (gdi32), working on the X
- * screen. A bitmap is a libgdiplus GpBitmap, which is what Mono's Image.FromHbitmap clones. */
+ * to be had here: GetDesktopWindow, GetDC, ReleaseDC, GetForegroundWindow and SetForegroundWindow
+ * (user32), CreateCompatibleDC, DeleteDC, CreateCompatibleBitmap, DeleteObject, SelectObject and
+ * BitBlt (gdi32), working on the X screen. A bitmap is a libgdiplus GpBitmap, which is what Mono's
+ * Image.FromHbitmap clones. */
 #include <X11/Xlib.h>
 #include <X11/Xutil.h>
 #include <stdlib.h>
@@ -10,6 +11,7 @@ typedef void *GpBitmap;
 int GdipCreateBitmapFromScan0(int width, int height, int stride, int format, unsigned char *scan0,
                               GpBitmap *bitmap);
 int GdipBitmapSetPixel(GpBitmap bitmap, int x, int y, unsigned int argb);
+int GdipDisposeImage(GpBitmap image);
 
 #define PIXEL_FORMAT_32BPP_ARGB 0x26200A
 #define SRCCOPY 0x00CC0020
@@ -40,10 +42,23 @@ void *GetDC(void *hwnd)
     return dc;
 }
 
+int ReleaseDC(void *hwnd, void *hdc)
+{
+    (void)hwnd;
+    free(hdc);
+    return 1;
+}
+
 void *CreateCompatibleDC(void *hdc)
 {
     (void)hdc;
     return calloc(1, sizeof(DC));
+}
+
+int DeleteDC(void *hdc)
+{
+    free(hdc);
+    return 1;
 }
 
 void *CreateCompatibleBitmap(void *hdc, int width, int height)
@@ -52,6 +67,12 @@ void *CreateCompatibleBitmap(void *hdc, int width, int height)
     (void)hdc;
     GdipCreateBitmapFromScan0(width, height, 0, PIXEL_FORMAT_32BPP_ARGB, NULL, &bitmap);
     return bitmap;
+}
+
+/* The only objects made here are bitmaps. */
+int DeleteObject(void *object)
+{
+    return GdipDisposeImage(object) == 0;
 }
 
 /* Selects a bitmap into a memory device context and gives back the one it held. */
