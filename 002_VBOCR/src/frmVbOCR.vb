@@ -182,19 +182,19 @@ L0:
 
 		' Combo2 items are Text, Rtf, Verbose, Binary, Bmp. With no selection the result stays 0.
 		If Combo2.SelectedIndex = 0 Then
-			GetTextType = 0
+			GetTextType = dfText
 		End If
 		If Combo2.SelectedIndex = 1 Then
-			GetTextType = 1
+			GetTextType = dfRtf
 		End If
 		If Combo2.SelectedIndex = 2 Then
-			GetTextType = 2
+			GetTextType = dfVerbose
 		End If
 		If Combo2.SelectedIndex = 3 Then
-			GetTextType = 3
+			GetTextType = dfBinary
 		End If
 		If Combo2.SelectedIndex = 4 Then
-			GetTextType = 4
+			GetTextType = dfBmp
 		End If
 
 	End Function
@@ -205,29 +205,29 @@ L0:
 
 		Params = 0
 		If Check_Bol.CheckState = System.Windows.Forms.CheckState.Checked Then
-			Params = Params Or 256
+			Params = Params Or dfBol
 		End If
 		If Check_Eol.CheckState = System.Windows.Forms.CheckState.Checked Then
-			Params = Params Or 512
+			Params = Params Or dfEol
 		End If
 		If Check_Space.CheckState = System.Windows.Forms.CheckState.Checked Then
-			Params = Params Or 1024
+			Params = Params Or dfSpace
 		End If
 		If Check_Char.CheckState = System.Windows.Forms.CheckState.Checked Then
-			Params = Params Or 2048
+			Params = Params Or dfChar
 		End If
 		If Check_Font.CheckState = System.Windows.Forms.CheckState.Checked Then
-			Params = Params Or 4096
+			Params = Params Or dfFont
 		End If
 		If Check_CharHex.CheckState = System.Windows.Forms.CheckState.Checked Then
-			Params = Params Or 8192
+			Params = Params Or dfCharHex
 		End If
 		If Check_CharFont.CheckState = System.Windows.Forms.CheckState.Checked Then
-			Params = Params Or 16384
+			Params = Params Or dfCharFont
 		End If
 		If Check_CharColor.CheckState = System.Windows.Forms.CheckState.Checked Then
 			' The flag bits start at 256. For example, Bol plus Char gives 256 Or 2048 = 2304.
-			Params = Params Or -32768
+			Params = Params Or dfCharColor
 		End If
 
 		GetRcgnParams = Params
