@@ -261,8 +261,6 @@ L0:
 			Exit Sub
 		End If
 
-		On Error GoTo L0
-
 		BeginWait()
 		OCRCtl1.Init()
 		If Option5.Checked Then
