@@ -155,8 +155,7 @@ namespace ExCSharp
             IntPtr bmp = CreateCompatibleBitmap(hdc, w, h);
             IntPtr oldBmp = SelectObject(hdcDest, bmp);
 
-            // Copies the w×h area starting at screen point (x, y) into the memory bitmap at (0,
-            // 0).
+            // Copies the w×h area starting at screen point (x, y) into the memory bitmap at (0, 0).
             BitBlt(hdcDest, 0, 0, w, h, hdc, x, y, SRCCOPY);
 
             // Selecting the old bitmap back returns the captured one and deselects it, so

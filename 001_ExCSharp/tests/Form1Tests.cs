@@ -1,4 +1,4 @@
-// The jobs of 001_ExCSharp, run through Form1 as the program shows it.
+// Tests of 001_ExCSharp, run through Form1 as the program shows it.
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;

@@ -1,4 +1,4 @@
-' The jobs of 002_VBOCR, run through frmVbOCR as the program shows it.
+' Tests of 002_VBOCR, run through frmVbOCR as the program shows it.
 Public Class FrmVbOCRTests
 	Implements IDisposable
 
